@@ -67,13 +67,13 @@ Module Ayuda
     End Function
 
     ''' <summary>Writes .\hdlinki.pic as PowerShell's Format-List leaves it.</summary>
-    Sub EscribirPic(numeroSerie As String, Optional tamaño As String = "500107862016")
+    Sub EscribirPic(numeroSerie As String)
         File.WriteAllLines("hdlinki.pic", {"", "",
             "Manufacturer : ACME",
             "Model        : Disco 500",
             "FriendlyName : ACME Disco 500",
             "SerialNumber : " & numeroSerie,
-            "Size         : " & tamaño})
+            "Size         : 500107862016"})
     End Sub
 
     Sub EscribirIni(nombre As String, ip As String, puerto As String, unidad As String)

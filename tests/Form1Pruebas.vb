@@ -116,7 +116,7 @@ Public Class Form1Pruebas
             Thread.CurrentPrincipal = New GenericPrincipal(New GenericIdentity("EMPRESA\pepe"), New String() {})
             Thread.CurrentThread.CurrentCulture = New CultureInfo("es-ES")
             Using conUsuario As New Form1()
-                EscribirPic("WD-12345", "500107862016")
+                EscribirPic("WD-12345")
                 conUsuario.LeerArchivoPic()
                 conUsuario.GrabarFicheroInfoHdd()
             End Using
