@@ -760,9 +760,9 @@ Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' Installs the service with the current IP, port and drive after confirmation. Every external
-    ''' command is started through Shell without waiting. The status is read only after Timer3 or
-    ''' Timer4 has given the commands a few seconds.
+    ''' Installs the service with the current IP, port and drive after confirmation. Each external
+    ''' command waits for the one before it, so the service exists before it is configured and
+    ''' started. The status is read only after Timer3 or Timer4 has elapsed.
     ''' </summary>
     Sub InstalarServicioSenior()
         Msg = "¿Seguro que quieres instalar el servicio de Senior?"
@@ -801,28 +801,28 @@ Public Class Form1
             'Comprobar la versión del sistema operativo para instalar versión de 32bit o 64bit
             If OS = "64" Then
                 InstalarServicio = ".\Serialsrv\Serialsrv64.exe -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
                 ' The same settings are passed again with -i added.
                 InstalarServicio = ".\Serialsrv\Serialsrv64.exe -i -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
             Else
                 InstalarServicio = ".\Serialsrv\Serialsrv.exe -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
                 InstalarServicio = ".\Serialsrv\Serialsrv.exe -i -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
             End If
             ' With IServicio "Si" the service is also started and Timer3 (5 s) follows. Otherwise
             ' Timer4 (3 s) follows. Both branches send the same failure and start-type settings.
             If IServicio = "Si" Then
                 'Reiniciar servicio caido 
                 IniciarServicio = "C:\Windows\System32\sc.exe failure Senior_Serial_Service reset=0 actions=restart/60000"
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
                 'Iniciar de forma automática 
                 IniciarServicio = "C:\Windows\System32\sc.exe config Senior_Serial_Service start=delayed-auto"
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
                 'Iniciar el servicio
                 IniciarServicio = "C:\Windows\System32\Net.exe start Senior_Serial_Service"
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
 
                 ' The controls stay locked until the timer fires and comprobarEstadoServicio1 sets
                 ' them from the real service state. Button3 stays enabled so the program can still
@@ -855,10 +855,10 @@ Public Class Form1
             Else
                 'Reiniciar servicio caido 
                 IniciarServicio = "C:\Windows\System32\sc.exe failure Senior_Serial_Service reset=0 actions=restart/60000"
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
                 'Iniciar de forma automática 
                 IniciarServicio = "C:\Windows\System32\sc.exe config Senior_Serial_Service start=delayed-auto"
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
                 PictureBox2.BackgroundImage = My.Resources.gear_add
                 Label15.Text = "Instalando Servicio..."
                 Label15.ForeColor = Color.MediumBlue
@@ -894,7 +894,7 @@ Public Class Form1
                 ' The rule is deleted by name before it is added. netsh adds a new rule each time,
                 ' even when one with the same name exists, so reinstalling would otherwise leave
                 ' duplicates.
-                Shell(IniciarServicio, vbHide)
+                Shell(IniciarServicio, vbHide, True)
                 'entrada al firewall de Windows
                 IniciarServicio = "C:\Windows\System32\netsh.exe advfirewall firewall add rule name=" & Chr(34) & "Senior Serial Service" & Chr(34) & " protocol=TCP dir=in localport=" & Puerto & " action=allow"
                 ' Opens inbound TCP on Puerto only. A later port change through Button4 does not
@@ -937,7 +937,7 @@ Public Class Form1
             End If
             'Desinstalar el servicio y borrar los ficheros ini
             InstalarServicio = ".\Serialsrv64.exe -u"
-            Shell(InstalarServicio, vbHide)
+            Shell(InstalarServicio, vbHide, True)
             If File.Exists(".\Serialsrv64.ini") = True Then
                 My.Computer.FileSystem.DeleteFile(".\Serialsrv64.ini")
             End If
@@ -954,9 +954,14 @@ Public Class Form1
             Response = MsgBox(Msg, Style, Title)
         Else
             PararServicioSenior2()
+            If AEFirewall = "Si" Then
+                'Borrar la regla en el firewall en Windows "Senior Serial Service"
+                IniciarServicio = "C:\Windows\System32\netsh.exe advfirewall firewall delete rule name=" & Chr(34) & "Senior Serial Service" & Chr(34)
+                Shell(IniciarServicio, vbHide)
+            End If
             'Desinstalar el servicio y borrar los ficheros ini
             InstalarServicio = ".\Serialsrv.exe -u"
-            Shell(InstalarServicio, vbHide)
+            Shell(InstalarServicio, vbHide, True)
             If File.Exists(".\Serialsrv.ini") = True Then
                 My.Computer.FileSystem.DeleteFile(".\Serialsrv.ini")
             End If
@@ -990,9 +995,13 @@ Public Class Form1
             serviceAvailable = False
         End Try
         If miServicio.Status <> ServiceControllerStatus.Running Then
-            ' Start returns once the request is sent and does not wait for Running. The status
-            ' shown right after can still be StartPending.
+            ' Start returns once the request is sent, so the status is read once the service runs,
+            ' or after 30 s if it does not.
             miServicio.Start()
+            Try
+                miServicio.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
+            Catch
+            End Try
             comprobarEstadoServicio1()
             Msg = "Servicio iniciado"
             Style = vbExclamation
@@ -1016,9 +1025,13 @@ Public Class Form1
         Catch
             serviceAvailable = False
         End Try
-        ' Stop likewise returns without waiting for Stopped.
+        ' Stop likewise returns at once, so the status is read once the service has stopped.
         If miServicio.Status <> ServiceControllerStatus.Stopped Then
             miServicio.Stop()
+            Try
+                miServicio.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+            Catch
+            End Try
             comprobarEstadoServicio1()
             Msg = "Servicio parado"
             Style = vbExclamation
@@ -1046,6 +1059,10 @@ Public Class Form1
         End Try
         If miServicio.Status <> ServiceControllerStatus.Stopped Then
             miServicio.Stop()
+            Try
+                miServicio.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+            Catch
+            End Try
             comprobarEstadoServicio1()
         End If
 
@@ -1364,7 +1381,7 @@ Public Class Form1
         End Try
 
 
-        If Not (serviceAvailable) Then
+        If serviceAvailable Then
             'Se comprueba el estado del servicio en lugar de comprobar que existe
             'lo que se controla diferente si el servicio existe, existe y está de alta, existe y está de baja
             PictureBox2.BackgroundImage = My.Resources.gear_ok
@@ -1523,7 +1540,8 @@ Public Class Form1
 
     ''' <summary>
     ''' Runs PowerShell to write the disk details of drive UDisco to .\hdlinki.pic, then parses that
-    ''' file. This runs on the UI thread, so the form does not respond until PowerShell exits.
+    ''' file when PowerShell succeeded. This runs on the UI thread, so the form does not respond
+    ''' until PowerShell exits.
     ''' </summary>
     Sub HddInfo2()
         Label17.Text = "Buscando Número de serie"
@@ -1546,17 +1564,30 @@ Public Class Form1
 
         psCommand.Append("""")
         Dim commandLine As String = psCommand.ToString()
-        Dim psProcess As New Process()
-        psProcess.StartInfo.FileName = "powershell.exe"
-        psProcess.StartInfo.Arguments = commandLine
-        psProcess.StartInfo.RedirectStandardOutput = True
-        psProcess.StartInfo.CreateNoWindow = True
-        psProcess.StartInfo.UseShellExecute = False
-        psProcess.StartInfo.RedirectStandardError = True
-        psProcess.Start()
-        ''GET OUTPUT FROM EXECUTED PROCESS#
-        Dim Output_HDD As String = psProcess.StandardOutput.ReadToEnd()
-        psProcess.WaitForExit()
+        Using psProcess As New Process()
+            psProcess.StartInfo.FileName = "powershell.exe"
+            psProcess.StartInfo.Arguments = commandLine
+            psProcess.StartInfo.RedirectStandardOutput = True
+            psProcess.StartInfo.CreateNoWindow = True
+            psProcess.StartInfo.UseShellExecute = False
+            psProcess.StartInfo.RedirectStandardError = True
+            psProcess.Start()
+            ''GET OUTPUT FROM EXECUTED PROCESS#
+            Dim Output_HDD As String = psProcess.StandardOutput.ReadToEnd()
+            psProcess.WaitForExit()
+            ' PowerShell exits with 1 when the drive has no partition or disk. hdlinki.pic then holds
+            ' nothing of this drive, so its serial and details are cleared and shown as not detected.
+            If psProcess.ExitCode <> 0 Then
+                NumeroSerieDisco = ""
+                cadenaLimpia1 = ""
+                cadenaLimpia2 = ""
+                cadenaLimpia3 = ""
+                cadenaLimpia4 = ""
+                textoModificado = ""
+                CargarNumerodeSerie()
+                Exit Sub
+            End If
+        End Using
         'Leer el fichero hdlinki.pic que se a creado con la información del disco duro
         LeerArchivoPic()
     End Sub
@@ -2038,10 +2069,10 @@ Public Class Form1
             End If
             If OS = "64" Then
                 InstalarServicio = ".\Serialsrv\Serialsrv64.exe -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
             Else
                 InstalarServicio = ".\Serialsrv\Serialsrv.exe -ip=" & IPLan & " -port=" & Puerto & " -drive=" & UDisco
-                Shell(InstalarServicio, vbHide)
+                Shell(InstalarServicio, vbHide, True)
             End If
             'Llamar a procedimiento iniciar servicio 
             IniciarServicioSenior()

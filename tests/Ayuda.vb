@@ -76,6 +76,18 @@ Module Ayuda
             "Size         : 500107862016"})
     End Sub
 
+    ''' <summary>
+    ''' Puts first on PATH a powershell.exe that fails as PowerShell does for a drive with no
+    ''' partition: an error on standard error, exit code 1 and no file written.
+    ''' </summary>
+    Sub PowerShellQueFalla()
+        Dim programa As String = Path.GetFullPath(Path.Combine("ps", "powershell.exe"))
+        Directory.CreateDirectory("ps")
+        File.WriteAllText(programa, "#!/bin/sh" & vbLf & "echo 'No MSFT_Partition objects found' >&2" & vbLf & "exit 1" & vbLf)
+        Process.Start("chmod", "+x " & programa).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", Path.GetDirectoryName(programa) & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
     Sub EscribirIni(nombre As String, ip As String, puerto As String, unidad As String)
         Directory.CreateDirectory("Serialsrv")
         File.WriteAllLines(Path.Combine("Serialsrv", nombre), {"ip=" & ip, "port=" & puerto, "drive=" & unidad})

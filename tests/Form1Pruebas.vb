@@ -12,7 +12,9 @@ Public Class Form1Pruebas
         For Each fichero As String In {"hdlinki.pic", "Serialsrvinfo.ini"}
             If File.Exists(fichero) Then File.Delete(fichero)
         Next
-        If Directory.Exists("Serialsrv") Then Directory.Delete("Serialsrv", True)
+        For Each carpeta As String In {"Serialsrv", "ps"}
+            If Directory.Exists(carpeta) Then Directory.Delete(carpeta, True)
+        Next
     End Sub
 
     Private Sub LeerDisco(numeroSerie As String)
@@ -29,6 +31,14 @@ Public Class Form1Pruebas
 
         LeerDisco("")
         Esperar(Function() formulario.Label17.Text <> "WD-12345")
+        Assert.Equal("Número de serie no detectado", formulario.Label17.Text)
+
+        ' The query for the selected drive fails and leaves the previous drive's file.
+        EscribirPic("WD-12345")
+        PowerShellQueFalla()
+        formulario.ListBox1.Items.Add("D")
+        formulario.ListBox1.SelectedIndex = 0
+        Esperar(Function() formulario.Label17.Text <> "Buscando Número de serie")
         Assert.Equal("Número de serie no detectado", formulario.Label17.Text)
     End Sub
 
