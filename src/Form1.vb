@@ -205,7 +205,7 @@ Public Class Form1
     Dim cadenaLimpia3 As String
     Dim cadenaLimpia4 As String
     Dim cadenaLimpia5 As String
-    Dim niAdpaters As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
+    Dim niAdapters As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
 #End Region
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -288,7 +288,7 @@ Public Class Form1
         'Crear carpeta y copiar archivos si no lo esta ya
         CrearCarpetayCopiarArchivossn()
         'Llamar al procedimiento para obtener el sistema operativo
-        InforcionSistemaOperativo()
+        InformacionSistemaOperativo()
         'Llamar al procedimiento para sacar el listado de los discos duros 
         ListadoDiscosDuros()
         'Poner el nombre del equipo en el label39
@@ -306,7 +306,7 @@ Public Class Form1
 
         'Mostrar radio button64 o 86 dependiendo del S.O.              
         If OS = "64" Then
-            ' OS was already set by InforcionSistemaOperativo above. Setting Checked raises
+            ' OS was already set by InformacionSistemaOperativo above. Setting Checked raises
             ' CheckedChanged only when the value changes, and the handler that fires sets OS again
             ' to the value chosen here.
             RadioButton1.Checked = False
@@ -1136,8 +1136,8 @@ Public Class Form1
         End If
     End Sub
 #End Region
-    Private Function GetDhcp(ByVal iSelectedAdpater As Integer) As Boolean
-        Return niAdpaters(iSelectedAdpater).GetIPProperties.GetIPv4Properties IsNot Nothing AndAlso niAdpaters(iSelectedAdpater).GetIPProperties.GetIPv4Properties.IsDhcpEnabled
+    Private Function GetDhcp(ByVal iSelectedAdapter As Integer) As Boolean
+        Return niAdapters(iSelectedAdapter).GetIPProperties.GetIPv4Properties IsNot Nothing AndAlso niAdapters(iSelectedAdapter).GetIPProperties.GetIPv4Properties.IsDhcpEnabled
     End Function
 
 #Region "Borrar datos configuración"
@@ -2141,7 +2141,7 @@ Public Class Form1
     ''' <summary>
     ''' Sets OS, Sistema and whether the user can choose the architecture.
     ''' </summary>
-    Sub InforcionSistemaOperativo()
+    Sub InformacionSistemaOperativo()
         'Leer la versión del sistema operativo
         Dim NomSO As String = My.Computer.Info.OSFullName
         Dim Vers As String = My.Computer.Info.OSVersion
