@@ -1476,9 +1476,7 @@ Public Class Form1
                 disco.VolumeLabel.ToString()
                 disco.DriveType.ToString()
                 disco.DriveFormat.ToString()
-                ' Contador is Integer, so the string from ToString is converted back by implicit
-                ' conversion.
-                Contador = disco.Name.Length.ToString
+                Contador = disco.Name.Length
                 UDisco = disco.Name.Substring(0, Contador - 2)
                 ListBox1.Items.Add(UDisco)
             End If
@@ -1497,7 +1495,7 @@ Public Class Form1
         'Buscar la ruta donde esta ejecutandose la aplicación y montar unidades de disco duro
         Dim rutaDirectorio As String = Application.ExecutablePath
         Dim unidadDisco As String = System.IO.Directory.GetDirectoryRoot(rutaDirectorio)
-        Contador = unidadDisco.Length.ToString
+        Contador = unidadDisco.Length
         DiscoInstSenior = unidadDisco.Substring(0, Contador - 2)
         UDisco = DiscoInstSenior
         UDisco = ListBox1.Text
