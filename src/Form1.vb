@@ -1203,8 +1203,7 @@ Public Class Form1
             GroupBox3.Enabled = True
             GroupBox4.Enabled = True
             GroupBox5.Enabled = True
-            Dim servicio As New ServiceController("Senior_Serial_Service")
-            Me.servicio = servicio
+            servicio = New ServiceController("Senior_Serial_Service")
             Dim elEstado As ServiceControllerStatus
             servicio.Refresh()
             elEstado = servicio.Status
@@ -1674,8 +1673,7 @@ Public Class Form1
         Else
             'Buscar cada punto para partir la cadena en varias 
             ' Dividir la cadena por cada ocurrencia del punto "."
-            Dim p As String = IP_Equipo
-            Dim ips() As String = p.Split(".")
+            Dim ips() As String = IP_Equipo.Split(".")
 
             If DHCP_Equipo = "Si" Then
                 TextBox1.Text = ""
@@ -1707,8 +1705,7 @@ Public Class Form1
         Else
             'Buscar cada punto para partir la cadena en varias 
             ' Dividir la cadena por cada ocurrencia del punto "."
-            Dim p As String = IP_Equipo
-            Dim ips() As String = p.Split(".")
+            Dim ips() As String = IP_Equipo.Split(".")
 
             IP1 = ips(0)
             IP2 = ips(1)
@@ -1720,8 +1717,7 @@ Public Class Form1
         Else
             'Buscar cada punto para partir la cadena en varias 
             ' Dividir la cadena por cada ocurrencia del punto "."
-            Dim p3 As String = MascRed
-            Dim mascaras() As String = p3.Split(".")
+            Dim mascaras() As String = MascRed.Split(".")
 
             Masc1 = mascaras(0)
             Masc2 = mascaras(1)
@@ -1733,8 +1729,7 @@ Public Class Form1
         Else
             'Buscar cada punto para partir la cadena en varias 
             ' Dividir la cadena por cada ocurrencia del punto "."
-            Dim p4 As String = PuertaERed
-            Dim PuertaE() As String = p4.Split(".")
+            Dim PuertaE() As String = PuertaERed.Split(".")
 
             PuertaERed1 = PuertaE(0)
             PuertaERed2 = PuertaE(1)
@@ -1754,8 +1749,7 @@ Public Class Form1
             Else
                 'Buscar cada punto para partir la cadena en varias 
                 ' Dividir la cadena por cada ocurrencia del punto "."
-                Dim p5 As String = Dns1Red
-                Dim ds1() As String = p5.Split(".")
+                Dim ds1() As String = Dns1Red.Split(".")
 
                 Dns1Red1 = ds1(0)
                 Dns1Red2 = ds1(1)
@@ -1776,8 +1770,7 @@ Public Class Form1
             Else
                 'Buscar cada punto para partir la cadena en varias 
                 ' Dividir la cadena por cada ocurrencia del punto "."
-                Dim p6 As String = Dns2Red
-                Dim ds2() As String = p6.Split(".")
+                Dim ds2() As String = Dns2Red.Split(".")
 
                 Dns2Red1 = ds2(0)
                 Dns2Red2 = ds2(1)
@@ -1830,8 +1823,7 @@ Public Class Form1
             Dim n As String = sn.ServiceName
             If n = "Senior_Serial_Service" Then
                 'si existe el servicio se para y actualizan los archivos y se inicia el servicio
-                Dim servicio As ServiceController = New ServiceController("Senior_Serial_Service")
-                Me.servicio = servicio
+                servicio = New ServiceController("Senior_Serial_Service")
                 Dim elEstado As ServiceControllerStatus
                 servicio.Refresh()
                 elEstado = servicio.Status
@@ -1894,10 +1886,8 @@ Public Class Form1
         fechaActual = Now
         'Coger nombre usuario sin el nombre del dominio
         Dim indice As Integer
-        Dim newTextNUsuario As String
         indice = NUsuario.IndexOf("\")
-        newTextNUsuario = NUsuario.Substring(indice + 1)
-        NUsuario = newTextNUsuario
+        NUsuario = NUsuario.Substring(indice + 1)
         Using sw As New StreamWriter(".\Serialsrvinfo.ini")
             sw.WriteLine("Nombre del equipo: " & NEquipo)
             sw.WriteLine("Nombre usuario: " & NUsuario)
@@ -1946,9 +1936,7 @@ Public Class Form1
                     Response = MsgBox(Msg, Style, Title)
                 End If
                 Dim PR2 As String ' Valor del 1r carácter
-                Dim PR As String
-                PR = IPLan
-                PR2 = PR.Substring(0, 1)
+                PR2 = IPLan.Substring(0, 1)
                 ' The IP is split only when it starts with a digit. Otherwise the boxes keep their
                 ' current values.
                 If PR2 <> "0" And PR2 <> "1" And PR2 <> "2" And PR2 <> "3" And PR2 <> "4" And PR2 <> "5" And PR2 <> "6" And PR2 <> "7" And PR2 <> "8" And PR2 <> "9" Then
@@ -1957,10 +1945,9 @@ Public Class Form1
                     GroupBox1.Text = "IP y Puerto del Servidor"
                     'Buscar cada punto para partir la cadena en varias 
                     ' Dividir la cadena por cada ocurrencia del punto "."
-                    Dim p As String = IPLan
                     ' ips(3) needs at least three dots in IPLan. A value with fewer raises
                     ' IndexOutOfRangeException.
-                    Dim ips() As String = p.Split(".")
+                    Dim ips() As String = IPLan.Split(".")
 
                     IP1 = ips(0)
                     TextBox1.Text = IP1
@@ -2011,10 +1998,9 @@ Public Class Form1
 
                 'Buscar cada punto para partir la cadena en varias 
                 ' Dividir la cadena por cada ocurrencia del punto "."
-                Dim p As String = IPLan
                 ' There is no first-character check in this branch, so the value is split directly
                 ' and needs at least three dots.
-                Dim ips() As String = p.Split(".")
+                Dim ips() As String = IPLan.Split(".")
 
                 IP1 = ips(0)
                 TextBox1.Text = IP1
