@@ -1820,8 +1820,7 @@ Public Class Form1
         'interesa utilizar, en este caso "Senior_Serial_Service"
 
         For Each sn As ServiceController In ServiceController.GetServices()
-            Dim n As String = sn.ServiceName
-            If n = "Senior_Serial_Service" Then
+            If sn.ServiceName = "Senior_Serial_Service" Then
                 'si existe el servicio se para y actualizan los archivos y se inicia el servicio
                 servicio = New ServiceController("Senior_Serial_Service")
                 Dim elEstado As ServiceControllerStatus
