@@ -928,13 +928,13 @@ Public Class Form1
     ''' GrabarFicheroSerialsrv and GrabarFicheroInfoHdd wrote to the working directory.
     ''' </summary>
     Sub DesInstalarServicioSenior()
+        PararServicioSenior2()
+        If AEFirewall = "Si" Then
+            'Borrar la regla en el firewall en Windows "Senior Serial Service"
+            IniciarServicio = "C:\Windows\System32\netsh.exe advfirewall firewall delete rule name=" & Chr(34) & "Senior Serial Service" & Chr(34)
+            Shell(IniciarServicio, vbHide)
+        End If
         If OS = "64" Then
-            PararServicioSenior2()
-            If AEFirewall = "Si" Then
-                'Borrar la regla en el firewall en Windows "Senior Serial Service"
-                IniciarServicio = "C:\Windows\System32\netsh.exe advfirewall firewall delete rule name=" & Chr(34) & "Senior Serial Service" & Chr(34)
-                Shell(IniciarServicio, vbHide)
-            End If
             'Desinstalar el servicio y borrar los ficheros ini
             InstalarServicio = ".\Serialsrv64.exe -u"
             Shell(InstalarServicio, vbHide, True)
@@ -953,12 +953,6 @@ Public Class Form1
             Title = Me.Text
             Response = MsgBox(Msg, Style, Title)
         Else
-            PararServicioSenior2()
-            If AEFirewall = "Si" Then
-                'Borrar la regla en el firewall en Windows "Senior Serial Service"
-                IniciarServicio = "C:\Windows\System32\netsh.exe advfirewall firewall delete rule name=" & Chr(34) & "Senior Serial Service" & Chr(34)
-                Shell(IniciarServicio, vbHide)
-            End If
             'Desinstalar el servicio y borrar los ficheros ini
             InstalarServicio = ".\Serialsrv.exe -u"
             Shell(InstalarServicio, vbHide, True)
